@@ -14,7 +14,7 @@ Public Class CANdoImport
     End Structure
 
     ''' <summary>
-    ''' The handle every call on an open adapter takes. No is the adapter's index in the device list.
+    ''' The handle every call on an open adapter takes. No is the adapter's number, which CANdoGetPID takes.
     ''' </summary>
     <StructLayout(LayoutKind.Sequential)> _
     Public Structure TCANdoUSB
