@@ -10,7 +10,7 @@ Public Class CANdoImport
     <StructLayout(LayoutKind.Sequential)> _
     Public Structure TCANdoDevice
         Public HardwareType As Integer
-        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=10)> Public SerialNo As String
+        Public SerialNo As Integer
     End Structure
 
     ''' <summary>
@@ -20,7 +20,7 @@ Public Class CANdoImport
     Public Structure TCANdoUSB
         Public OpenFlag As Integer
         <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=20)> Public Description As String
-        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=10)> Public SerialNo As String
+        Public SerialNo As Integer
         Public No As Integer
     End Structure
 

@@ -83,11 +83,11 @@ Public Class Form1
                 ' overflowing.
                 For i As UInt32 = 0 To NoOfDevices - 1
                     If CANdoDevices(i).HardwareType = 1 Then
-                        ComboBox1.Items.Add("CANdo S/N " & Format("0000", CANdoDevices(i).SerialNo))
+                        ComboBox1.Items.Add("CANdo S/N " & Format(CANdoDevices(i).SerialNo, "0000"))
                     ElseIf CANdoDevices(i).HardwareType = 2 Then
-                        ComboBox1.Items.Add("CANdoISO S/N " & Format("0000", CANdoDevices(i).SerialNo))
+                        ComboBox1.Items.Add("CANdoISO S/N " & Format(CANdoDevices(i).SerialNo, "0000"))
                     ElseIf CANdoDevices(i).HardwareType = 3 Then
-                        ComboBox1.Items.Add("CANdo AUTO S/N " & Format("0000", CANdoDevices(i).SerialNo))
+                        ComboBox1.Items.Add("CANdo AUTO S/N " & Format(CANdoDevices(i).SerialNo, "0000"))
                     Else
                         ' Unknown types still get an entry, so a list index stays equal to its
                         ' CANdoDevices index.

@@ -12,8 +12,8 @@
 #include <string.h>
 #include <time.h>
 
-typedef struct { int HardwareType; char SerialNo[10]; } TCANdoDevice;
-typedef struct { int OpenFlag; char Description[20]; char SerialNo[10]; int No; } TCANdoUSB;
+typedef struct { int HardwareType; int SerialNo; } TCANdoDevice;
+typedef struct { int OpenFlag; char Description[20]; int SerialNo; int No; } TCANdoUSB;
 typedef struct {
     unsigned char HardwareVersion, SoftwareVersion, Status, BusState;
     unsigned int TimeStamp;
@@ -36,8 +36,7 @@ typedef struct { int WriteIndex, ReadIndex, FullFlag; } TCANdoCANBufferControl;
 static const char *descriptions[] = { "?", "CANdo", "CANdoISO", "CANdo AUTO" };
 
 typedef struct {
-    int type;
-    char serial[10];
+    int type, serial;
     int open, running;
     double bit_rate, started;
     TCANdoCAN bus[BUS_FRAMES];
@@ -71,11 +70,11 @@ static Adapter *opened(TCANdoUSB *usb)
     return &adapters[usb->No];
 }
 
-static int find(int type, const char *serial)
+static int find(int type, int serial)
 {
     int i;
     for (i = 0; i < known; i++)
-        if (adapters[i].type == type && strcmp(adapters[i].serial, serial) == 0)
+        if (adapters[i].type == type && adapters[i].serial == serial)
             return i;
     return -1;
 }
@@ -96,18 +95,17 @@ int CANdoGetDevices(TCANdoDevice *devices, unsigned int *count)
 {
     const char *list = getenv("CANDO_DEVICES");
     unsigned int found = 0;
-    int type, used, i;
-    char serial[10];
-    while (list && sscanf(list, " %d:%9[^,]%n", &type, serial, &used) == 2) {
+    int type, serial, used, i;
+    while (list && sscanf(list, " %d:%d%n", &type, &serial, &used) == 2) {
         i = find(type, serial);
         if (i < 0 && known < MAX_ADAPTERS) {
             i = known++;
             adapters[i].type = type;
-            strcpy(adapters[i].serial, serial);
+            adapters[i].serial = serial;
         }
         if (i >= 0 && found < *count) {
             devices[found].HardwareType = type;
-            strcpy(devices[found].SerialNo, serial);
+            devices[found].SerialNo = serial;
             found++;
         }
         list = strchr(list + used, ',');
@@ -132,7 +130,7 @@ int CANdoOpenDevice(TCANdoUSB *usb, TCANdoDevice *device)
     a->waiting = 0;
     usb->OpenFlag = 1;
     strcpy(usb->Description, descriptions[a->type >= 1 && a->type <= 3 ? a->type : 0]);
-    strcpy(usb->SerialNo, a->serial);
+    usb->SerialNo = a->serial;
     usb->No = i;
     return 0;
 }

@@ -45,7 +45,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub GetDevicesListsEachAdapterByType()
-        Show("2:1234,1:0456,3:0789,9:0001")
+        Show("2:1234,1:456,3:0789,9:0001")
         form.Button1.PerformClick()
         Assert.Equal({"CANdoISO S/N 1234", "CANdo S/N 0456", "CANdo AUTO S/N 0789", "?"}, form.ComboBox1.Items.Cast(Of String)())
         Assert.Equal(0, form.ComboBox1.SelectedIndex)
@@ -62,8 +62,8 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub StartOpensTheSelectedAdapter()
-        Start("1:0456,2:1234")
-        Assert.Equal("CANdo S/N 0456 @ 250k Baud", form.Label1.Text)
+        Start("1:456,2:1234")
+        Assert.Equal("CANdo S/N 456 @ 250k Baud", form.Label1.Text)
         Assert.StartsWith("IDE   ID   RTR", form.TextBox1.Text)
         Assert.True(form.Button4.Enabled)
         Assert.True(form.Timer1.Enabled)
