@@ -220,19 +220,28 @@ Public Class Form1
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim MsgType As Byte
         Dim Remote As Byte
-        ' Empty or non-hex text throws here, and nothing sends.
-        Dim MsgID As UInt32 = UInt32.Parse(TextBox2.Text, Globalization.NumberStyles.HexNumber)
+        Dim MsgID As UInt32
         Dim Data(8) As Byte
-        ' All eight bytes are parsed whatever the DLC or the Remote setting. Disabled data boxes
-        ' must still hold valid hex.
-        Data(0) = Byte.Parse(TextBox3.Text, Globalization.NumberStyles.HexNumber)
-        Data(1) = Byte.Parse(TextBox4.Text, Globalization.NumberStyles.HexNumber)
-        Data(2) = Byte.Parse(TextBox5.Text, Globalization.NumberStyles.HexNumber)
-        Data(3) = Byte.Parse(TextBox6.Text, Globalization.NumberStyles.HexNumber)
-        Data(4) = Byte.Parse(TextBox7.Text, Globalization.NumberStyles.HexNumber)
-        Data(5) = Byte.Parse(TextBox8.Text, Globalization.NumberStyles.HexNumber)
-        Data(6) = Byte.Parse(TextBox9.Text, Globalization.NumberStyles.HexNumber)
-        Data(7) = Byte.Parse(TextBox10.Text, Globalization.NumberStyles.HexNumber)
+        Try
+            ' Empty or non-hex text is reported, and nothing sends.
+            MsgID = UInt32.Parse(TextBox2.Text, Globalization.NumberStyles.HexNumber)
+            ' All eight bytes are parsed whatever the DLC or the Remote setting. Disabled data
+            ' boxes must still hold valid hex.
+            Data(0) = Byte.Parse(TextBox3.Text, Globalization.NumberStyles.HexNumber)
+            Data(1) = Byte.Parse(TextBox4.Text, Globalization.NumberStyles.HexNumber)
+            Data(2) = Byte.Parse(TextBox5.Text, Globalization.NumberStyles.HexNumber)
+            Data(3) = Byte.Parse(TextBox6.Text, Globalization.NumberStyles.HexNumber)
+            Data(4) = Byte.Parse(TextBox7.Text, Globalization.NumberStyles.HexNumber)
+            Data(5) = Byte.Parse(TextBox8.Text, Globalization.NumberStyles.HexNumber)
+            Data(6) = Byte.Parse(TextBox9.Text, Globalization.NumberStyles.HexNumber)
+            Data(7) = Byte.Parse(TextBox10.Text, Globalization.NumberStyles.HexNumber)
+        Catch ex As FormatException
+            Label4.Text = "Invalid ID or data"
+            Exit Sub
+        Catch ex As OverflowException
+            Label4.Text = "Invalid ID or data"
+            Exit Sub
+        End Try
         If CheckBox1.Checked = True Then
             ' Follows the "29 Bit" box.
             MsgType = 1

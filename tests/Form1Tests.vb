@@ -74,6 +74,9 @@ Public Class Form1Tests
         Start()
         form.Button4.PerformClick()
         Assert.Equal("Message sent", form.Label4.Text)
+        form.TextBox2.Text = ""
+        form.Button4.PerformClick()
+        Assert.Equal("Invalid ID or data", form.Label4.Text)
     End Sub
 
     <Fact>
