@@ -148,16 +148,23 @@ Public Class Form1
                                     Timer1.Enabled = True
                                 Else
                                     Label1.Text = "Unable to set state"
+                                    CANdoImport.CANdoClose(CANdoUSB)
                                 End If
+                            Else
+                                Label1.Text = "Unable to flush buffers"
+                                CANdoImport.CANdoClose(CANdoUSB)
                             End If
                         Else
                             Label1.Text = "Unable to set filters"
+                            CANdoImport.CANdoClose(CANdoUSB)
                         End If
                     Else
                         Label1.Text = "Unable to set mode"
+                        CANdoImport.CANdoClose(CANdoUSB)
                     End If
                 Else
                     Label1.Text = "Unable to set baud rate"
+                    CANdoImport.CANdoClose(CANdoUSB)
                 End If
             Else
                 Label1.Text = "Device unavailable"
