@@ -30,7 +30,7 @@ Public Class Form1
     Private CANBufferControl As CANdoImport.TCANdoCANBufferControl
 
     ''' <summary>
-    ''' Column indices into BAUD_RATE, in the same order as its rows.
+    ''' Column indices into BAUD_RATE.
     ''' </summary>
     Public Enum REG As Integer
         BRP = 0
@@ -119,10 +119,10 @@ Public Class Form1
                 ' PHSEG1, PHSEG2, PROPSEG. For example, row 3 passes 1, 7, 5, 4. That row gives
                 ' 1+5+8+6 = 20 time quanta with the sample taken after 14, which is 70%.
                 If CANdoImport.CANdoSetBaudRate(CANdoUSB, 0, _
-                                                BAUD_RATE(ComboBox2.SelectedIndex, 0) - 1, _
-                                                BAUD_RATE(ComboBox2.SelectedIndex, 2) - 1, _
-                                                BAUD_RATE(ComboBox2.SelectedIndex, 3) - 1, _
-                                                BAUD_RATE(ComboBox2.SelectedIndex, 1) - 1, _
+                                                BAUD_RATE(ComboBox2.SelectedIndex, REG.BRP) - 1, _
+                                                BAUD_RATE(ComboBox2.SelectedIndex, REG.PHSEG1) - 1, _
+                                                BAUD_RATE(ComboBox2.SelectedIndex, REG.PHSEG2) - 1, _
+                                                BAUD_RATE(ComboBox2.SelectedIndex, REG.PROPSEG) - 1, _
                                                 0) = 0 Then
                     ' Configuration runs in order: bit rate, mode, filters, flush, then state 1.
                     ' Each step runs only if the one before returned 0.
