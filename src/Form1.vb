@@ -23,8 +23,7 @@ Public Class Form1
     Private CANBufferControlPointer As IntPtr
     Private CANData As CANdoImport.TCANdoCAN
     ''' <summary>
-    ''' Its Length sets how many frame slots the unmanaged ring has. It must stay equal to the 2048
-    ''' wrap in Timer1_Tick.
+    ''' Its Length sets how many frame slots the unmanaged ring has, and where Timer1_Tick wraps.
     ''' </summary>
     Private CANDataBuffer(2047) As CANdoImport.TCANdoCAN
     Private CANBufferControl As CANdoImport.TCANdoCANBufferControl
@@ -410,8 +409,8 @@ Public Class Form1
             Next
             Mssg = Mssg & CANData.TimeStamp.ToString & Environment.NewLine
             TextBox1.AppendText(Mssg)
-            ' Wraps at 2048, the slot count set in Form1_Load.
-            If (CANBufferControl.ReadIndex + 1) < 2048 Then
+            ' Wraps after the last slot.
+            If (CANBufferControl.ReadIndex + 1) < CANDataBuffer.Length Then
                 CANBufferControl.ReadIndex += 1
             Else
                 CANBufferControl.ReadIndex = 0
