@@ -62,12 +62,16 @@ static unsigned int timestamp(Adapter *a)
     return a->running ? (unsigned int)((now() - a->started) * 1e6) : 0;
 }
 
+/* The adapter with this number, or NULL when it isn't open. */
+static Adapter *open_adapter(int no)
+{
+    return no >= 0 && no < known && adapters[no].open ? &adapters[no] : NULL;
+}
+
 /* The adapter that a handle names, or NULL when that handle isn't open. */
 static Adapter *opened(TCANdoUSB *usb)
 {
-    if (!usb || !usb->OpenFlag || usb->No < 0 || usb->No >= known || !adapters[usb->No].open)
-        return NULL;
-    return &adapters[usb->No];
+    return usb && usb->OpenFlag ? open_adapter(usb->No) : NULL;
 }
 
 static int find(int type, int serial)
@@ -285,9 +289,10 @@ int CANdoTransmit(TCANdoUSB *usb, unsigned char ide, unsigned int id, unsigned c
 
 int CANdoGetPID(int no, char *pid)
 {
-    if (no < 0 || no >= known || !adapters[no].open)
+    Adapter *a = open_adapter(no);
+    if (!a)
         return 1;
-    sprintf(pid, "%04x", 0xcd00 + adapters[no].type);
+    sprintf(pid, "%04x", 0xcd00 + a->type);
     return 0;
 }
 
